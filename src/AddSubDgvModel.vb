@@ -53,4 +53,8 @@ Module AddSubDgvModel
 
     End Sub
 
+    Public Sub proDgvMov(ByVal Obj As DataGridView, ByVal i As Integer, ByVal j As Integer, ByVal value As Single)
+        Obj(i, j).Value = value
+    End Sub
+
 End Module

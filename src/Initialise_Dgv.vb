@@ -330,4 +330,150 @@ Module Initialise_Dgv
         End With
     End Sub
 
+    ''' <summary>
+    ''' Column 0 holds the row labels under header; columns 1 to cols are headed 1 to cols.
+    ''' </summary>
+    Sub InitializeDataGridView(ByVal dgv As DataGridView, ByVal cols As Integer, ByVal rows As Integer, ByVal header As String)
+        With dgv
+            .AllowUserToAddRows = False
+            .RowHeadersVisible = False
+            .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+            .ScrollBars = ScrollBars.Vertical
+            .ColumnHeadersHeight = DGV_HIGHT
+            .ColumnCount = cols + 1
+            .Columns(0).HeaderText = header
+            .Columns(0).ReadOnly = True
+            For i = 1 To cols
+                .Columns(i).HeaderText = i
+            Next
+            .RowTemplate.Height = DGV_HIGHT
+            .RowCount = rows
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' A settings grid holds three settings a row, each three columns wide: name, value, unit.
+    ''' Only the value columns can be edited.
+    ''' </summary>
+    Sub setupDgv_Setup(ByVal dgv As DataGridView, ByVal cols As Integer, ByVal rows As Integer)
+        For j = 0 To rows - 1
+            For i = 0 To cols
+                dgv(i, j).ReadOnly = i Mod 3 <> 1
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Setting i of a settings grid: the value column of setting i Mod 3 in row i \ 3.
+    ''' </summary>
+    Function proRdDgv3(ByVal Obj As DataGridView, ByVal i As Integer) As Object
+        Return Obj(3 * (i Mod 3) + 1, i \ 3).Value
+    End Function
+
+    ''' <summary>
+    ''' Every grid of the three windows starts with 0 in each cell a user can edit and the row's
+    ''' number in column 0.
+    ''' </summary>
+    Sub ResetDgvDat()
+        proResetDgvDat(FrmMain)
+        proResetDgvDat(frmAfrRecord)
+        proResetDgvDat(frmAfrPoor)
+    End Sub
+
+    Sub proResetDgvDat(ByVal parent As Control)
+        For Each c As Control In parent.Controls
+            If TypeOf c Is DataGridView Then
+                For Each r As DataGridViewRow In CType(c, DataGridView).Rows
+                    For Each cell As DataGridViewCell In r.Cells
+                        If cell.ColumnIndex = 0 Then
+                            cell.Value = r.Index + 1
+                        ElseIf Not cell.ReadOnly Then
+                            cell.Value = 0
+                        End If
+                    Next
+                Next
+            End If
+            proResetDgvDat(c)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Lays the grid out on its window below the window's tool strip.
+    ''' </summary>
+    Sub proDgvSetup(ByVal dgv As DataGridView, ByVal frm As Form, ByVal tsp As ToolStrip)
+        dgv.SetBounds(0, tsp.Height, frm.ClientSize.Width, frm.ClientSize.Height - tsp.Height)
+        dgv.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
+    End Sub
+
+    ''' <summary>
+    ''' Colours each numeric data cell from the table's lowest value (white) to its highest (red).
+    ''' </summary>
+    Sub proDgv_Color_B(ByVal dgv As DataGridView)
+        Dim lo As Single = Single.MaxValue, hi As Single = Single.MinValue
+        For Each cell As DataGridViewCell In proDataCells(dgv)
+            lo = Math.Min(lo, CSng(cell.Value))
+            hi = Math.Max(hi, CSng(cell.Value))
+        Next
+        For Each cell As DataGridViewCell In proDataCells(dgv)
+            Dim k As Integer = If(hi > lo, 155 * (cell.Value - lo) / (hi - lo), 0)
+            cell.Style.BackColor = Color.FromArgb(255, 255 - k, 255 - k)
+        Next
+    End Sub
+
+    Function proDataCells(ByVal dgv As DataGridView) As List(Of DataGridViewCell)
+        Dim cells As New List(Of DataGridViewCell)
+        For Each r As DataGridViewRow In dgv.Rows
+            For i = 1 To dgv.ColumnCount - 1
+                If IsNumeric(r.Cells(i).Value) Then cells.Add(r.Cells(i))
+            Next
+        Next
+        Return cells
+    End Function
+
+    Sub proSelect(ByVal obj As Object)
+        obj.Checked = True
+    End Sub
+
+    Sub proUnSelect(ByVal obj As Object)
+        obj.Checked = False
+    End Sub
+
+    Sub proShow(ByVal obj As Object)
+        obj.Visible = True
+    End Sub
+
+    Sub proUnShow(ByVal obj As Object)
+        obj.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' AllNoShow(True) hides every bank table of the six functions and every import toggle.
+    ''' </summary>
+    Sub AllNoShow(ByVal b As Boolean)
+        For i = 1 To 4
+            For Each s In {"Dgv_Oil_Time", "Dgv_Oil_Angle", "Dgv_Ign_Angle", "Dgv_Ign_Time", "Dgv_AF_Dat", "Dgv_Ect_Motor"}
+                FrmMain.Controls.Find(s & i, True)(0).Visible = Not b
+            Next
+            For Each Imp In {ImpInjTime, ImpInjAngle, ImpIgnAngle, ImpIgnTime, ImpAfr, ImpEctMotor, ImpIdleLimit}
+                Imp(i).Visible = Not b
+            Next
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Puts the table of the chosen function (SwObjFun) and bank (SwObjNumber) on show.
+    ''' </summary>
+    Sub proShowFunction()
+        With FrmMain
+            aaaaOilTime(SwObjFun, .tspBtnOilTime1)
+            aaaaOilAngle(SwObjFun, .tspBtnOilAngle2)
+            aaaaIgnAngle(SwObjFun, .tspBtnIgnAngle3)
+            aaaaIgnTime(SwObjFun, .tspBtnIgnTime4)
+            OnAfrSelected(SwObjFun, .tspBtnAfr5)
+            aaaaIdleLimit(SwObjFun, .tspBtnIdleLimit6)
+        End With
+        proShow(ShowDgv)
+        proDgv_Color()
+    End Sub
+
 End Module

@@ -59,7 +59,13 @@ Module UartTypeDef
 
     End Structure
 
-
+    ''' <summary>
+    ''' The real-time values of the unit: vAFR is the AFR sensor's voltage.
+    ''' </summary>
+    Public RT As RT_DAT
+    Structure RT_DAT
+        Dim vAFR As Single
+    End Structure
 
 
 End Module

@@ -273,10 +273,10 @@ Module macroReckon
     Public Function proCheckAFR_Dat() As Boolean
 
         With FrmMain
-            If Not proCheckDgv(.Dgv_Ign_Time1) Then Return False
-            If Not proCheckDgv(.Dgv_Ign_Time2) Then Return False
-            If Not proCheckDgv(.Dgv_Ign_Time3) Then Return False
-            If Not proCheckDgv(.Dgv_Ign_Time4) Then Return False
+            If Not proCheckDgv(.Dgv_AF_Dat1) Then Return False
+            If Not proCheckDgv(.Dgv_AF_Dat2) Then Return False
+            If Not proCheckDgv(.Dgv_AF_Dat3) Then Return False
+            If Not proCheckDgv(.Dgv_AF_Dat4) Then Return False
         End With
         Return True
     End Function

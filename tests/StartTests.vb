@@ -1,0 +1,22 @@
+Public Class StartTests
+
+    Private Function Start() As FrmMain
+        Dim f = My.MyProject.Forms.FrmMain
+        If Not f.Visible Then f.Show()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub StartBuildsEveryTable()
+        Dim f = Start()
+        Assert.Equal(31, f.Dgv_Oil_Time1.ColumnCount)
+        Assert.Equal(14, f.Dgv_Oil_Time1.RowCount)
+        Assert.Equal(9, f.Dgv_Option.ColumnCount)
+        Assert.Equal(4, f.Dgv_Option.RowCount)
+        Assert.Same(f.Dgv_Oil_Time1, ShowDgv)
+        Assert.True(f.Dgv_Oil_Time1.Visible)
+        Assert.Equal(DockStyle.Top, f.tspMain.Dock)
+        Assert.Equal(DockStyle.None, f.tspFunction.Dock)
+    End Sub
+
+End Class
