@@ -1,13 +1,9 @@
 Public Class StartTests
 
-    Private Function Start() As FrmMain
-        Dim f = My.MyProject.Forms.FrmMain
-        If Not f.Visible Then f.Show()
-        Return f
-    End Function
-
     <Fact>
     Public Sub StartBuildsEveryTable()
+        ' A new FrmMain, whatever the tests before have chosen.
+        My.MyProject.Forms.FrmMain = Nothing
         Dim f = Start()
         Assert.Equal(31, f.Dgv_Oil_Time1.ColumnCount)
         Assert.Equal(14, f.Dgv_Oil_Time1.RowCount)
