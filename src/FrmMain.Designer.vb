@@ -97,6 +97,7 @@ Partial Class FrmMain
         MenuStrip.Items.AddRange({MenuFile, MenuData, MenuCom, menuStudyTPS, menuHelp})
         tspFunction.Items.AddRange({tspBtnOilTime1, tspBtnOilAngle2, tspBtnIgnAngle3, tspBtnIgnTime4, tspBtnAfr5, tspBtnIdleLimit6})
         tspNumber.Items.AddRange({TspNo1, TspNo2, TspNo3, TspNo4})
+        txtInput.TextBox.MinimumSize = New Size(80, 0)
         cboUnit.Items.AddRange({"Value", "%"})
         cboUnit.SelectedIndex = 0
         tspAddSub.Items.AddRange({txtInput, cboUnit, tspBtnAdd, tspBtnSub})
@@ -105,10 +106,10 @@ Partial Class FrmMain
         Controls.AddRange({tspMain, MenuStrip})
         MainMenuStrip = MenuStrip
 
-        Put(Me, 0, 52, 560, 25, tspFunction)
-        Put(Me, 570, 52, 420, 25, tspNumber)
-        Put(Me, 1000, 52, 340, 25, tspAddSub)
-        Put(Me, 1350, 52, 240, 25, tspAFR_Tab)
+        Put(Me, 0, 52, 410, 25, tspFunction)
+        Put(Me, 420, 52, 520, 25, tspNumber)
+        Put(Me, 960, 52, 330, 25, tspAddSub)
+        Put(Me, 1300, 52, 270, 25, tspAFR_Tab)
 
         ' The twenty bank tables share one area, one on show at a time.
         Put(Me, 0, 80, 1570, 308, pnlDgv)
