@@ -98,7 +98,7 @@ Partial Class FrmMain
         tspFunction.Items.AddRange({tspBtnOilTime1, tspBtnOilAngle2, tspBtnIgnAngle3, tspBtnIgnTime4, tspBtnAfr5, tspBtnIdleLimit6})
         tspNumber.Items.AddRange({TspNo1, TspNo2, TspNo3, TspNo4})
         txtInput.TextBox.MinimumSize = New Size(80, 0)
-        cboUnit.Items.AddRange({"Value", "%"})
+        cboUnit.Items.AddRange({"Amount", "%"})
         cboUnit.SelectedIndex = 0
         tspAddSub.Items.AddRange({txtInput, cboUnit, tspBtnAdd, tspBtnSub})
         tspAFR_Tab.Items.AddRange({tspBtnAfrRecord, tspBtnAfrPoor})

@@ -338,6 +338,7 @@ Module Initialise_Dgv
             .AllowUserToAddRows = False
             .RowHeadersVisible = False
             .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+            ' The columns fill the width, so the table scrolls only up and down.
             .ScrollBars = ScrollBars.Vertical
             .ColumnHeadersHeight = DGV_HIGHT
             .ColumnCount = cols + 1

@@ -11,6 +11,7 @@ Public Class StartTests
         Assert.Equal(4, f.Dgv_Option.RowCount)
         Assert.Same(f.Dgv_Oil_Time1, ShowDgv)
         Assert.True(f.Dgv_Oil_Time1.Visible)
+        Assert.True(f.GroupBoxAFR.Font.Bold)
         Assert.Equal(DockStyle.Top, f.tspMain.Dock)
         Assert.Equal(DockStyle.None, f.tspFunction.Dock)
     End Sub
