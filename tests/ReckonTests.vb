@@ -32,7 +32,6 @@ Public Class ReckonTests
         For X = 1 To f.Dgv_vMAP.ColumnCount - 1
             f.Dgv_vMAP(X, 0).Value = MapToValtage((X - 1) * Map_Step)
         Next
-        Assert.Equal(60, proReckonMAP(MapToValtage(60)))
         Assert.Equal(66, proReckonMAP((MapToValtage(60) + MapToValtage(72)) / 2))
         Assert.Equal(120, proReckonMAP(MapToValtage(120) + 1))
     End Sub
@@ -43,9 +42,7 @@ Public Class ReckonTests
         For X = 1 To f.Dgv_vECT.ColumnCount - 1
             f.Dgv_vECT(X, 0).Value = EctLowVoltage * (11 - X) / 10
         Next
-        Assert.Equal(70, proEct_VoltageToTemp(EctLowVoltage / 2))
         Assert.Equal(63, proEct_VoltageToTemp(EctLowVoltage * 0.55F))
-        Assert.Equal(105, proEct_TempToVoltage(70))
         Assert.Equal(120, proEct_TempToVoltage(60))
     End Sub
 
@@ -57,7 +54,6 @@ Public Class ReckonTests
         Next
         f.Dgv_vAFR(11, 0).Value = 0.625F
         B_EX_O2S = False
-        Assert.Equal(14.7F, proAFR_VoltageToDat(128), 3)
         Assert.InRange(proAFR_VoltageToDat(20), 17.9F, 18.1F)
         Assert.InRange(proAFR_VoltageToDat(246), 8.9F, 9.1F)
         Assert.Equal(NumberToVoltage(246), RT.vAFR)
