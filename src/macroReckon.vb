@@ -178,8 +178,9 @@ Module macroReckon
     End Function
 
     ''' <summary>
-    ''' Only columns 1 to 10 are read. Comparing column 1 with column 10 decides whether the search
-    ''' looks for &gt;= or &lt;=.
+    ''' Only columns 1 to 10 are read. Column n holds the voltage for the ratio 19 - n, as in
+    ''' AFR_VoltageToDat. The ratio falls across the columns whichever way the voltages run, so
+    ''' both branches look for the first column whose ratio is at or below i.
     ''' </summary>
     Public Function A_F_To_Voltage(ByVal i As Single) As Single
         Dim t1 As Single
@@ -189,20 +190,20 @@ Module macroReckon
 
                 For n = 2 To 10
                     t2 = .Dgv_vAFR.Item(n, 0).Value
-                    If i >= Convert.ToSingle(.Dgv_vAFR.Item(n, 0).Value) Then
+                    If i >= 19 - n Then
 
-                        Return Interpolation.proReckonA(.Dgv_vAFR.Item(n - 1, 0).Value, .Dgv_vAFR.Item(n - 1, 0).Value, .Dgv_vAFR.Item(n, 0).Value, .Dgv_vAFR.Item(n, 0).Value, i)
+                        Return Interpolation.proReckonA(20 - n, .Dgv_vAFR.Item(n - 1, 0).Value, 19 - n, .Dgv_vAFR.Item(n, 0).Value, i)
                     End If
                 Next n
 
             Else
                 For n = 2 To 10
-                    If i <= Convert.ToSingle(.Dgv_vAFR.Item(n, 0).Value) Then
-                        Return Interpolation.proReckonA(.Dgv_vAFR.Item(n - 1, 0).Value, .Dgv_vAFR.Item(n - 1, 0).Value, .Dgv_vAFR.Item(n, 0).Value, .Dgv_vAFR.Item(n, 0).Value, i)
+                    If i >= 19 - n Then
+                        Return Interpolation.proReckonA(20 - n, .Dgv_vAFR.Item(n - 1, 0).Value, 19 - n, .Dgv_vAFR.Item(n, 0).Value, i)
                     End If
                 Next n
             End If
-            Return Interpolation.proReckonA(.Dgv_vAFR.Item(9, 0).Value, .Dgv_vAFR.Item(9, 0).Value, .Dgv_vAFR.Item(10, 0).Value, .Dgv_vAFR.Item(10, 0).Value, i)
+            Return Interpolation.proReckonA(10, .Dgv_vAFR.Item(9, 0).Value, 9, .Dgv_vAFR.Item(10, 0).Value, i)
         End With
 
 

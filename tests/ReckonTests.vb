@@ -63,6 +63,9 @@ Public Class ReckonTests
         Assert.Equal(14.25F, proAFR_VoltageToDat(640), 3)
         Assert.Equal(3.125F, RT.vAFR)
         B_EX_O2S = False
+
+        f.Dgv_vAFR(2, 0).Value = 4.9F
+        Assert.Equal(3.25F, A_F_To_Voltage(14.5F), 3)
     End Sub
 
     <Fact>
