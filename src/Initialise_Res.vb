@@ -1,4 +1,4 @@
-Module Initialise_Res
+Partial Module Initialise_Res
 
     Public FontMain As New Font("Arial", 9)
     Public FontMain_BB As New Font("Arial", 9, FontStyle.Bold)

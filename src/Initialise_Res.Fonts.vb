@@ -1,4 +1,4 @@
-Module Initialise_Res2
+Partial Module Initialise_Res
 
 #Region "被 Initialise 子过程调用"
 
