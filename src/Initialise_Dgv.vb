@@ -165,7 +165,7 @@ Module Initialise_Dgv
     ''' is set to the grid of the current bank and the import controls of all four banks are made
     ''' visible. Otherwise this function's button is only unselected.
     ''' </summary>
-    Sub aaaaOilTime(ByVal obj As Object, ByVal obj2 As Object)
+    Sub OnOilTimeSelected(ByVal obj As Object, ByVal obj2 As Object)
 
         With FrmMain
             If obj.Name = obj2.Name Then
@@ -212,7 +212,7 @@ Module Initialise_Dgv
     ''' directly. Both groups are shown only while this function is selected, and are hidden again
     ''' on any other button.
     ''' </summary>
-    Sub aaaaIdleLimit(ByVal obj As Object, ByVal obj2 As Object)
+    Sub OnIdleLimitSelected(ByVal obj As Object, ByVal obj2 As Object)
 
         With FrmMain
 
@@ -245,7 +245,7 @@ Module Initialise_Dgv
         End With
     End Sub
 
-    Sub aaaaOilAngle(ByVal obj As Object, ByVal obj2 As Object)
+    Sub OnOilAngleSelected(ByVal obj As Object, ByVal obj2 As Object)
 
         With FrmMain
             If obj.Name = obj2.Name Then
@@ -265,7 +265,7 @@ Module Initialise_Dgv
         End With
     End Sub
 
-    Sub aaaaIgnAngle(ByVal obj As Object, ByVal obj2 As Object)
+    Sub OnIgnAngleSelected(ByVal obj As Object, ByVal obj2 As Object)
 
         With FrmMain
             If obj.Name = obj2.Name Then
@@ -286,7 +286,7 @@ Module Initialise_Dgv
         End With
     End Sub
 
-    Sub aaaaIgnTime(ByVal obj As Object, ByVal obj2 As Object)
+    Sub OnIgnTimeSelected(ByVal obj As Object, ByVal obj2 As Object)
 
         With FrmMain
             If obj.Name = obj2.Name Then
@@ -466,12 +466,12 @@ Module Initialise_Dgv
     ''' </summary>
     Sub proShowFunction()
         With FrmMain
-            aaaaOilTime(SwObjFun, .tspBtnOilTime1)
-            aaaaOilAngle(SwObjFun, .tspBtnOilAngle2)
-            aaaaIgnAngle(SwObjFun, .tspBtnIgnAngle3)
-            aaaaIgnTime(SwObjFun, .tspBtnIgnTime4)
+            OnOilTimeSelected(SwObjFun, .tspBtnOilTime1)
+            OnOilAngleSelected(SwObjFun, .tspBtnOilAngle2)
+            OnIgnAngleSelected(SwObjFun, .tspBtnIgnAngle3)
+            OnIgnTimeSelected(SwObjFun, .tspBtnIgnTime4)
             OnAfrSelected(SwObjFun, .tspBtnAfr5)
-            aaaaIdleLimit(SwObjFun, .tspBtnIdleLimit6)
+            OnIdleLimitSelected(SwObjFun, .tspBtnIdleLimit6)
         End With
         proShow(ShowDgv)
         proDgv_Color()
