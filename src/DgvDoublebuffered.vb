@@ -5,13 +5,13 @@ Module DgvDoublebuffered
     ''' <summary>
     ''' Applies the borderless renderer to these five tool strips.
     ''' </summary>
-    Sub proTspNoWhile()
+    Sub proTspNoBorder()
         With FrmMain
-            proTspNoWhileA(.tspAddSub)
-            proTspNoWhileA(.tspMain)
-            proTspNoWhileA(.tspFunction)
-            proTspNoWhileA(.tspNumber)
-            proTspNoWhileA(.tspAFR_Tab)
+            proTspNoBorderA(.tspAddSub)
+            proTspNoBorderA(.tspMain)
+            proTspNoBorderA(.tspFunction)
+            proTspNoBorderA(.tspNumber)
+            proTspNoBorderA(.tspAFR_Tab)
 
         End With
     End Sub
@@ -28,7 +28,7 @@ Module DgvDoublebuffered
         Protected Overrides Sub OnRenderToolStripBorder(ByVal e As System.Windows.Forms.ToolStripRenderEventArgs)
         End Sub
     End Class
-    Sub proTspNoWhileA(ByVal Obj As ToolStrip)
+    Sub proTspNoBorderA(ByVal Obj As ToolStrip)
 
         Obj.Renderer = New CustomRenderer()
 

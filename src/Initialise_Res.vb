@@ -52,7 +52,7 @@ Partial Module Initialise_Res
 
         proInilitizeDataGridView()
         proDgvDoublebuffered()
-        proTspNoWhile()
+        proTspNoBorder()
         ResFont()
 
         With FrmMain
