@@ -6,7 +6,6 @@ Module AddSubDgvModel
         Dim txtInput As Single
         Dim value As Single, Sub_Add As Single
         Dim unit As Single
-        Dim ObjName As String = Obj.Name
 
         ' A hidden grid or non-numeric input leaves all cells unchanged.
         If Obj.Visible = False Then Exit Sub
@@ -16,8 +15,6 @@ Module AddSubDgvModel
             txtInput = .txtInput.Text
 
         End With
-
-        If IsNumeric(txtInput) = False Then Exit Sub
 
         Dim i As Integer, j As Integer
 

@@ -46,7 +46,7 @@ Module DgvDoublebuffered
     ''' pi is Nothing and SetValue throws.
     ''' </summary>
     Sub proDgv_Double(ByVal Obj As DataGridView)
-        Dim dgvType As Type = Obj.[GetType]()
+        Dim dgvType As Type = Obj.GetType()
         Dim pi As PropertyInfo = dgvType.GetProperty("DoubleBuffered", (BindingFlags.Instance Or BindingFlags.NonPublic))
         pi.SetValue(Obj, True, Nothing)
     End Sub

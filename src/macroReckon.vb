@@ -27,10 +27,8 @@ Module macroReckon
     ''' Integer, so it is rounded to a whole number.
     ''' </summary>
     Public Function proReckonMAP(i As Single) As Integer
-        Dim DAT_Temp As Single
         With FrmMain
             For X = 2 To .Dgv_vMAP.ColumnCount - 1
-                DAT_Temp = .Dgv_vMAP.Item(X, 0).Value
                 If i <= .Dgv_vMAP.Item(X, 0).Value Then
                     ' Uses the segment between columns X - 1 and X. With Map_Step 12 and X = 3,
                     ' the segment runs from 12 to 24. An i below column 1 is handled by the first
@@ -56,7 +54,7 @@ Module macroReckon
     Public SensorTable As SensorRecord
 
     Public Function MapToValtage(i As Single) As Single
-        Return Math.Round(Interpolation.proReckonA(0, MapMinValtage, MapMaxValue, MapMaxValtage, i), 2)
+        Return Math.Round(Interpolation.proReckonA(MapMinValue, MapMinValtage, MapMaxValue, MapMaxValtage, i), 2)
     End Function
 
 #End Region
@@ -69,10 +67,8 @@ Module macroReckon
     ''' is the reverse of the MAP grid.
     ''' </summary>
     Public Function proEct_VoltageToTemp(ByVal i As Single) As Integer
-        Dim DAT_Temp As Single
         With FrmMain
             For X = 2 To .Dgv_vECT.ColumnCount - 1
-                DAT_Temp = .Dgv_vECT.Item(X, 0).Value
                 If i >= .Dgv_vECT.Item(X, 0).Value Then
                     Return Interpolation.proReckonA(.Dgv_vECT.Item(X - 1, 0).Value, (X - 2) * Ect_Step, .Dgv_vECT.Item(X, 0).Value, (X - 1) * Ect_Step, i)
                 End If
@@ -93,7 +89,7 @@ Module macroReckon
                 ' T is the upper temperature of the segment. With X = 2 it is 14, so any i up to
                 ' 14 uses columns 1 and 2.
                 If i <= T Then
-                    T = Interpolation.proReckonA((X - 2) * Ect_Step, .Dgv_vECT.Item(X - 1, 0).Value, (X - 1) * Ect_Step, .Dgv_vECT.Item(X - 0, 0).Value, i)
+                    T = Interpolation.proReckonA((X - 2) * Ect_Step, .Dgv_vECT.Item(X - 1, 0).Value, (X - 1) * Ect_Step, .Dgv_vECT.Item(X, 0).Value, i)
                     T = CInt(VoltageToNumber(T) / 4)
                     Return T
                 End If
@@ -112,12 +108,10 @@ Module macroReckon
     ''' holds at (ColumnCount - 2) * 6.
     ''' </summary>
     Public Function proReckonIAT(ByVal i As Single) As Integer
-        Dim DAT_Temp As Single
 
         With FrmMain
 
             For X = 2 To .Dgv_vIAT.ColumnCount - 1
-                DAT_Temp = .Dgv_vIAT.Item(X, 0).Value
                 If i >= .Dgv_vIAT.Item(X, 0).Value Then
                     Return Interpolation.proReckonA(.Dgv_vIAT.Item(X - 1, 0).Value, (X - 2) * Iat_Step, .Dgv_vIAT.Item(X, 0).Value, (X - 1) * Iat_Step, i)
                 End If
@@ -183,13 +177,10 @@ Module macroReckon
     ''' both branches look for the first column whose ratio is at or below i.
     ''' </summary>
     Public Function A_F_To_Voltage(ByVal i As Single) As Single
-        Dim t1 As Single
-        Dim t2 As Single
         With FrmMain
             If Convert.ToSingle(.Dgv_vAFR.Item(1, 0).Value) > Convert.ToSingle(.Dgv_vAFR.Item(10, 0).Value) Then
 
                 For n = 2 To 10
-                    t2 = .Dgv_vAFR.Item(n, 0).Value
                     If i >= 19 - n Then
 
                         Return Interpolation.proReckonA(20 - n, .Dgv_vAFR.Item(n - 1, 0).Value, 19 - n, .Dgv_vAFR.Item(n, 0).Value, i)
